@@ -1,0 +1,9 @@
+Partial Public Class TopForm
+    Inherits System.Windows.Forms.Form
+
+    Private Sub LinkLabel_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel.LinkClicked
+        ' Set first, so the link shows as visited even if the browser fails to open.
+        LinkLabel.LinkVisited = True
+        System.Diagnostics.Process.Start("http://www.toolsite.example/asmk/index.htm")
+    End Sub
+End Class
