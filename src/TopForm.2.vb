@@ -45,7 +45,7 @@ Partial Public Class TopForm
 
         '推定小次郎
         'ラベル、プログレスバー、推定開始ボタン設定
-        KojiroLabel.Text = strkojiro
+        TelrelixLabel.Text = strkojiro
 
         With EstLabel1
             .Text = strstage & " 1"
