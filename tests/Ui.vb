@@ -1,6 +1,8 @@
 Imports System.Reflection
 Imports System.Threading
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs a test on a thread of its own: the program's default form instances belong to the thread,
 ''' so each test starts with new forms, as a new start of the program would.
