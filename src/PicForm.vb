@@ -279,6 +279,232 @@ Public Class PicForm
 
     End Sub
 
+    '描画ボタン（リセット）
+    ''' <summary>
+    ''' Reads the items from CoordForm's grid, sets every display flag, colour and size to its
+    ''' default, draws the map and becomes Reset, which does the same again.
+    ''' </summary>
+    Private Sub DrawButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DrawButton.Click
+
+        '座標とパラメータ（μ, κ, ω２）の読み込み
+        With CoordForm.CoordGridView
+            nitem = .RowCount - 1
+            ReDim label(nitem - 1), oams(nitem - 1, ndim - 1), ocen(nitem - 1, ndim - 1), oxyz(nitem - 1, ndim - 1)
+            ReDim xyz(nitem - 1, ndim - 1), param(nitem - 1, nvm - 1), bessel(nitem - 1)
+            For i = 1 To nitem
+                label(i - 1) = .Item(0, i).Value
+                For k = 0 To ndim - 1
+                    oams(i - 1, k) = .Item(1 + k, i).Value
+                    ocen(i - 1, k) = .Item(1 + ndim + k, i).Value
+                Next k
+                For k = 0 To nvm - 1
+                    param(i - 1, k) = .Item(1 + 2 * ndim + k, i).Value
+                Next k
+                bessel(i - 1) = Math.Exp(TopForm.LnBesselI(0, param(i - 1, 1)))
+            Next i
+        End With
+
+        '既定値
+        ReDim displabel(nitem - 1), dispyolk(nitem - 1), dispwhite(nitem - 1), dispshell(nitem - 1)
+        ReDim shellpenrgb(nitem - 1, 2), labelbrushrgb(nitem - 1, 2), yolkbrushrgb(nitem - 1, 2), whitebrushrgb(nitem - 1, 2)
+        ReDim labelfslist(nitem - 1), circlesizelist(nitem - 1), vmsizelist(nitem - 1)
+        For i = 0 To nitem - 1
+            displabel(i) = 1
+            dispyolk(i) = 1
+            dispwhite(i) = 1
+            dispshell(i) = 1
+            SetRgb(shellpenrgb, i, shellpen.Color)
+            SetRgb(labelbrushrgb, i, CType(labelbrush, SolidBrush).Color)
+            SetRgb(yolkbrushrgb, i, CType(yolkbrush, SolidBrush).Color)
+            SetRgb(whitebrushrgb, i, CType(whitebrush, SolidBrush).Color)
+            labelfslist(i) = labelfs0
+            circlesizelist(i) = circlesize0
+            vmsizelist(i) = vmsize0
+        Next i
+        dispaxis = 1
+        axisfs = axisfs0
+        axisfnt = axisfnt0
+        axispen = axispen0
+        axisbrush = axisbrush0
+
+        DrawMap()
+
+        MapCopyButton.Enabled = True
+        MapPropertyGroupBox.Enabled = True
+        DrawButton.Text = strreset
+
+    End Sub
+
+    ''' <summary>
+    ''' Draws the map of the map type: the axes, and for each item its egg white, eggshell, egg yolk
+    ''' and label. Map units become pixels through punit and picscale, y upwards, the origin at
+    ''' the picture's centre; the axes reach one tick past the largest coordinate.
+    ''' </summary>
+    Private Sub DrawMap()
+
+        c1 = 0
+        For i = 0 To nitem - 1
+            For k = 0 To ndim - 1
+                oxyz(i, k) = If(maptype = 0, oams(i, k), ocen(i, k))
+                c1 = Math.Max(c1, Math.Abs(oxyz(i, k)))
+            Next k
+        Next i
+        axisrange = (Math.Ceiling(c1 / axistickunit - 0.000001) + 1) * axistickunit
+        picscale = Math.Min(wpic, hpic) / (2 * punit + 50) / axisrange
+        Dim unit As Single = punit * picscale
+        Dim cx As Single = wpic / 2, cy As Single = hpic / 2
+
+        MapPicBox.Image = New Bitmap(CInt(wpic), CInt(hpic))
+        map = Graphics.FromImage(MapPicBox.Image)
+        map.SmoothingMode = SmoothingMode.AntiAlias
+        map.Clear(Color.White)
+
+        '座標軸：目盛りは axistickunit ごと、数字は軸の長さに応じて間引く
+        If dispaxis = 1 Then
+            Dim nt As Integer = Math.Round(axisrange / axistickunit)
+            Dim every As Integer = Math.Ceiling(axisrange)
+            axisXstringformat.Alignment = StringAlignment.Center
+            axisYstringformat.Alignment = StringAlignment.Far
+            axisYstringformat.LineAlignment = StringAlignment.Center
+            map.DrawLine(axispen, cx - unit * CSng(axisrange), cy, cx + unit * CSng(axisrange), cy)
+            map.DrawLine(axispen, cx, cy - unit * CSng(axisrange), cx, cy + unit * CSng(axisrange))
+            For k = -nt To nt
+                Dim t As Single = unit * CSng(k * axistickunit)
+                map.DrawLine(axispen, cx + t, cy - 3, cx + t, cy + 3)
+                map.DrawLine(axispen, cx - 3, cy - t, cx + 3, cy - t)
+                If k <> 0 AndAlso k Mod every = 0 Then
+                    map.DrawString(Format(k * axistickunit, "0.0"), axisfnt, axisbrush, cx + t, cy + 4, axisXstringformat)
+                    map.DrawString(Format(k * axistickunit, "0.0"), axisfnt, axisbrush, cx - 4, cy - t, axisYstringformat)
+                End If
+            Next k
+        End If
+
+        '各項目：卵白、卵殻、卵黄、ラベル
+        Dim wmax As Double = 0
+        For i = 0 To nitem - 1
+            wmax = Math.Max(wmax, param(i, 2))
+        Next i
+        labelstringformat.Alignment = StringAlignment.Center
+        labelstringformat.LineAlignment = StringAlignment.Far
+        For i = 0 To nitem - 1
+            xyz(i, 0) = cx + unit * CSng(oxyz(i, 0))
+            xyz(i, 1) = cy - unit * CSng(oxyz(i, 1))
+            ' The radius in direction theta: vmsize times omega2 over the largest omega2 times the
+            ' von Mises density of theta relative to the uniform one, 1/(2 pi): 1 all round at
+            ' kappa = 0.
+            Dim pts(tlen) As PointF
+            For t = 0 To tlen
+                Dim th As Double = ss * t
+                Dim r As Double = vmsizelist(i) * param(i, 2) / wmax * Math.Exp(param(i, 1) * Math.Cos(th - param(i, 0))) / bessel(i)
+                oegg(t, 0) = xyz(i, 0) + r * Math.Cos(th)
+                oegg(t, 1) = xyz(i, 1) - r * Math.Sin(th)
+                egg(t, 0) = oegg(t, 0)
+                egg(t, 1) = oegg(t, 1)
+                pts(t) = New PointF(egg(t, 0), egg(t, 1))
+            Next t
+            If dispwhite(i) = 1 Then map.FillPolygon(New SolidBrush(Color.FromArgb(argbconst, RgbColor(whitebrushrgb, i))), pts)
+            If dispshell(i) = 1 Then map.DrawPolygon(New Pen(RgbColor(shellpenrgb, i), shellpen.Width), pts)
+            Dim cs As Single = circlesizelist(i)
+            If dispyolk(i) = 1 Then map.FillEllipse(New SolidBrush(RgbColor(yolkbrushrgb, i)), xyz(i, 0) - cs / 2, xyz(i, 1) - cs / 2, cs, cs)
+            If displabel(i) = 1 Then
+                map.DrawString(label(i), New Font(ffamily, CSng(labelfslist(i))), New SolidBrush(RgbColor(labelbrushrgb, i)), _
+                               xyz(i, 0), xyz(i, 1) - cs / 2, labelstringformat)
+            End If
+        Next i
+
+        MapPicBox.Refresh()
+
+    End Sub
+
+    '表示/非表示ボタン
+    Private Sub DisplayButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DisplayButton.Click
+
+        If MapPropertyComboBox.SelectedIndex = 1 Then dispaxis = 1 - dispaxis
+        For Each i As Integer In ItemCheckedListBox.CheckedIndices
+            Select Case MapPropertyComboBox.SelectedIndex
+                Case 2
+                    displabel(i) = 1 - displabel(i)
+                Case 3
+                    dispyolk(i) = 1 - dispyolk(i)
+                Case 4
+                    dispwhite(i) = 1 - dispwhite(i)
+                Case 5
+                    dispshell(i) = 1 - dispshell(i)
+            End Select
+        Next i
+        DrawMap()
+
+    End Sub
+
+    '色変更ボタン
+    Private Sub ChangeColorButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChangeColorButton.Click
+
+        If MapColorDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim c As Color = MapColorDialog.Color
+        If MapPropertyComboBox.SelectedIndex = 1 Then
+            axispen = New Pen(c, axispen.Width)
+            axisbrush = New SolidBrush(c)
+        End If
+        For Each i As Integer In ItemCheckedListBox.CheckedIndices
+            Select Case MapPropertyComboBox.SelectedIndex
+                Case 2
+                    SetRgb(labelbrushrgb, i, c)
+                Case 3
+                    SetRgb(yolkbrushrgb, i, c)
+                Case 4
+                    SetRgb(whitebrushrgb, i, c)
+                Case 5
+                    SetRgb(shellpenrgb, i, c)
+            End Select
+        Next i
+        DrawMap()
+
+    End Sub
+
+    'サイズ変更ボタン
+    Private Sub SizeUpButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SizeUpButton.Click
+        ChangeSize(1)
+    End Sub
+
+    Private Sub SizeDownButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SizeDownButton.Click
+        ChangeSize(-1)
+    End Sub
+
+    ''' <summary>
+    ''' Grows (sign 1) or shrinks (sign -1) the chosen property by one step, a fifth of its
+    ''' default: the axis numbers or a checked item's label, yolk, or egg (white and shell). A size
+    ''' does not shrink below one step.
+    ''' </summary>
+    Private Sub ChangeSize(ByVal sign As Integer)
+
+        If MapPropertyComboBox.SelectedIndex = 1 Then
+            axisfs = Math.Max(axisfs0 / 5, axisfs + sign * axisfs0 / 5)
+            axisfnt = New Font(ffamily, CSng(axisfs))
+        End If
+        For Each i As Integer In ItemCheckedListBox.CheckedIndices
+            Select Case MapPropertyComboBox.SelectedIndex
+                Case 2
+                    labelfslist(i) = Math.Max(labelfs0 / 5, labelfslist(i) + sign * labelfs0 / 5)
+                Case 3
+                    circlesizelist(i) = Math.Max(circlesize0 / 5, circlesizelist(i) + sign * circlesize0 / 5)
+                Case 4, 5
+                    vmsizelist(i) = Math.Max(vmsize0 / 5, vmsizelist(i) + sign * vmsize0 / 5)
+            End Select
+        Next i
+        DrawMap()
+
+    End Sub
+
+    Private Sub SetRgb(ByVal rgb(,) As Double, ByVal i As Integer, ByVal c As Color)
+        rgb(i, 0) = c.R
+        rgb(i, 1) = c.G
+        rgb(i, 2) = c.B
+    End Sub
+
+    Private Function RgbColor(ByVal rgb(,) As Double, ByVal i As Integer) As Color
+        Return Color.FromArgb(CInt(rgb(i, 0)), CInt(rgb(i, 1)), CInt(rgb(i, 2)))
+    End Function
+
     Private Sub MapCloseButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MapCloseButton.Click
 
         ' Hide keeps this instance and its settings for the next showing.
