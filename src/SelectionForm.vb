@@ -499,7 +499,8 @@ Public Class SelectionForm
     '----------------------------
     Private Sub ItemSelectionLinkLabel_LinkClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles ItemSelectionLinkLabel.LinkClicked
         ItemSelectionLinkLabel.LinkVisited = True
-        Call System.Diagnostics.Process.Start("http://www.help.example/asmk/HLP001.htm")
+        ' Mono's Process.Start opens no URL by itself; xdg-open hands it to the browser.
+        Call System.Diagnostics.Process.Start("xdg-open", "http://www.help.example/asmk/HLP001.htm")
     End Sub
 
     '----------------------------
