@@ -302,9 +302,10 @@ Partial Public Class TopForm
         For i As Integer = 0 To n - 1
             Dim ca As Double = p(5 * i + 2), sa As Double = p(5 * i + 3)
             Dim ka As Double = Math.Sqrt(ca * ca + sa * sa)
-            Dim lnc As Double = p(5 * i + 4) - Math.Log(2 * Math.PI) - LnBesselI(0, ka)
+            Dim lni0 As Double = LnBesselI(0, ka)
+            Dim lnc As Double = p(5 * i + 4) - Math.Log(2 * Math.PI) - lni0
             ' A(kappa)/kappa = I1(kappa)/(kappa I0(kappa)), 1/2 at kappa = 0.
-            Dim a As Double = If(ka > 0, Math.Exp(LnBesselI(1, ka) - LnBesselI(0, ka)) / ka, 0.5)
+            Dim a As Double = If(ka > 0, Math.Exp(LnBesselI(1, ka) - lni0) / ka, 0.5)
             For j As Integer = 0 To n - 1
                 If j = i Then Continue For
                 Dim dx As Double = p(5 * j) - p(5 * i), dy As Double = p(5 * j + 1) - p(5 * i + 1)
