@@ -160,14 +160,7 @@ Public Class PicForm
         End With
         ReverseButton.Text = strreverse
 
-        'マップ対象項目チェックリスト設定
-        nitem = CoordForm.CoordGridView.RowCount - 1
-        With ItemCheckedListBox.Items
-            .Clear()
-            For i = 1 To nitem
-                .Add(CoordForm.CoordGridView.Item(0, i).Value, True)
-            Next i
-        End With
+        FillItemList()
 
         'プロパティグループボックス
         MapPropertyGroupBox.Text = strproperty
@@ -200,6 +193,23 @@ Public Class PicForm
         End With
 
         DrawButton.Focus()
+
+    End Sub
+
+    ''' <summary>
+    ''' Fills the item list from CoordForm's grid, every item checked, so that the list follows
+    ''' the items of the latest analysis.
+    ''' </summary>
+    Private Sub FillItemList()
+
+        'マップ対象項目チェックリスト設定
+        nitem = CoordForm.CoordGridView.RowCount - 1
+        With ItemCheckedListBox.Items
+            .Clear()
+            For i = 1 To nitem
+                .Add(CoordForm.CoordGridView.Item(0, i).Value, True)
+            Next i
+        End With
 
     End Sub
 
@@ -286,9 +296,10 @@ Public Class PicForm
     ''' </summary>
     Private Sub DrawButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DrawButton.Click
 
+        FillItemList()
+
         '座標とパラメータ（μ, κ, ω２）の読み込み
         With CoordForm.CoordGridView
-            nitem = .RowCount - 1
             ReDim label(nitem - 1), oams(nitem - 1, ndim - 1), ocen(nitem - 1, ndim - 1), oxyz(nitem - 1, ndim - 1)
             ReDim xyz(nitem - 1, ndim - 1), param(nitem - 1, nvm - 1), bessel(nitem - 1)
             For i = 1 To nitem

@@ -158,4 +158,31 @@ Public Class MapTests
                    Assert.True(top.DisplayButton_AMS.Enabled)
                End Sub)
     End Sub
+
+    <Fact>
+    Sub AfterASecondAnalysisResetListsItsItemsAndDisplayTogglesThem()
+        Dim path As String = Books.Write(Books.Labels(6), Books.Plain(6))
+        Ui.Run(Sub()
+                   Dim top = Ui.ShowTopForm()
+                   Dim sel = Books.Load(top, path)
+                   Dim pic = prilerio.My.MyProject.Forms.PicForm
+                   For Each row As Integer In {-1, 2}
+                       If row >= 0 Then
+                           top.ItemSelectionButton.PerformClick()
+                           Books.ClickCell(sel.ItemSelectionGridView, 1, row)
+                       End If
+                       sel.ItemSelectSetButton.PerformClick()
+                       Assert.Equal({"Analysis results added to the Excel workbook."}, Ui.Messages(Sub() top.AnalysisButton_AMS.PerformClick()))
+                       top.DisplayButton_AMS.PerformClick()
+                       pic.DrawButton.PerformClick()
+                       If row < 0 Then pic.MapCloseButton.PerformClick()
+                   Next
+                   Assert.Equal({"A", "B", "D", "E", "F"}, pic.ItemCheckedListBox.Items.Cast(Of String)())
+                   Assert.Equal(5, pic.ItemCheckedListBox.CheckedIndices.Count)
+                   Choose(pic, "Label", 0)
+                   pic.DisplayButton.PerformClick()
+                   Assert.True(LabelPixels(pic, 0) > 5)
+                   Assert.Equal(0, LabelPixels(pic, 4))
+               End Sub)
+    End Sub
 End Class
