@@ -166,17 +166,20 @@ Public Class MapTests
                    Dim top = Ui.ShowTopForm()
                    Dim sel = Books.Load(top, path)
                    Dim pic = prilerio.My.MyProject.Forms.PicForm
-                   For Each row As Integer In {-1, 2}
-                       If row >= 0 Then
-                           top.ItemSelectionButton.PerformClick()
-                           Books.ClickCell(sel.ItemSelectionGridView, 1, row)
-                       End If
-                       sel.ItemSelectSetButton.PerformClick()
-                       Assert.Equal({"Analysis results added to the Excel workbook."}, Ui.Messages(Sub() top.AnalysisButton_AMS.PerformClick()))
-                       top.DisplayButton_AMS.PerformClick()
-                       pic.DrawButton.PerformClick()
-                       If row < 0 Then pic.MapCloseButton.PerformClick()
-                   Next
+                   Dim done = {"Analysis results added to the Excel workbook."}
+                   sel.ItemSelectSetButton.PerformClick()
+                   Assert.Equal(done, Ui.Messages(Sub() top.AnalysisButton_AMS.PerformClick()))
+                   top.DisplayButton_AMS.PerformClick()
+                   pic.DrawButton.PerformClick()
+                   pic.MapCloseButton.PerformClick()
+
+                   ' The second run leaves item C out.
+                   top.ItemSelectionButton.PerformClick()
+                   Books.ClickCell(sel.ItemSelectionGridView, 1, 2)
+                   sel.ItemSelectSetButton.PerformClick()
+                   Assert.Equal(done, Ui.Messages(Sub() top.AnalysisButton_AMS.PerformClick()))
+                   top.DisplayButton_AMS.PerformClick()
+                   pic.DrawButton.PerformClick()
                    Assert.Equal({"A", "B", "D", "E", "F"}, pic.ItemCheckedListBox.Items.Cast(Of String)())
                    Assert.Equal(5, pic.ItemCheckedListBox.CheckedIndices.Count)
                    Choose(pic, "Label", 0)
