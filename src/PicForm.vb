@@ -220,7 +220,9 @@ Public Class PicForm
         With MapPicBox '地図描画窓とマップ設定
 
             .Image = New Bitmap(.Size.Width, .Size.Height)
-            Graphics.FromImage(.Image).Clear(Color.White)
+            Using g As Graphics = Graphics.FromImage(.Image)
+                g.Clear(Color.White)
+            End Using
         End With
 
         With Me

@@ -254,30 +254,41 @@ Public Class SelectionForm
         End With
 
         Dim xlapp As New Excel.Application
-        Dim xlWb As Excel.Workbook = xlapp.Workbooks.Open(TopForm.FilePathText.Text)
-        xlApp.Visible = False
-        Dim xlWs1 As Excel.Worksheet = xlWb.Worksheets(TopForm.DataSheetNameCombo.Text)
-        ' The data width ends at the last contiguous non-empty header cell. For example, skycol=3
-        ' and End landing on column 8 give ncol=6.
-        Dim ecol As Integer = xlWs1.Cells(bluerow, skycol).End(Excel.XlDirection.xlToRight).column
-        ncol = ecol - skycol + 1
-        ' The row count is found the same way down the row-head column. For example, skyrow=4 and
-        ' End landing on row 13 give erow=10.
-        Dim erow As Integer = xlWs1.Cells(skyrow, bluecol).End(Excel.XlDirection.xlDown).row - skyrow + 1
-        Dim objRange As Excel.Range
-        objRange = xlWs1.Range(xlWs1.Cells(skyrow, skycol), xlWs1.Cells(skyrow + erow - 1, skycol + ncol - 1))
-        ' Range.Value returns 1-based arrays, hence the i-1 offsets below.
-        Dim objData11 As Object(,) = objRange.Value
-        objRange = xlWs1.Range(xlWs1.Cells(bluerow, skycol), xlWs1.Cells(bluerow, ecol))
-        Dim objColhead As Object(,) = objRange.Value
-        objRange = xlWs1.Range(xlWs1.Cells(skyrow, bluecol), xlWs1.Cells(skyrow + erow - 1, bluecol))
-        Dim objRowhead As Object(,) = objRange.Value
-        ' Changes are discarded. Everything needed is already copied into arrays, so Excel can
-        ' quit before the grid is filled.
-        xlWb.Close(False)
-        xlApp.Quit()
-        xlWb = Nothing : xlWs1 = Nothing : objRange = Nothing
+        Dim xlWb As Excel.Workbook = Nothing
+        Dim xlWs1 As Excel.Worksheet = Nothing
+        Dim erow As Integer
+        Dim objRange As Excel.Range = Nothing
+        Dim objData11, objColhead, objRowhead As Object(,)
+        Try
+            xlWb = xlapp.Workbooks.Open(TopForm.FilePathText.Text)
+            xlApp.Visible = False
+            xlWs1 = xlWb.Worksheets(TopForm.DataSheetNameCombo.Text)
+            ' The data width ends at the last contiguous non-empty header cell. For example, skycol=3
+            ' and End landing on column 8 give ncol=6.
+            Dim ecol As Integer = xlWs1.Cells(bluerow, skycol).End(Excel.XlDirection.xlToRight).column
+            ncol = ecol - skycol + 1
+            ' The row count is found the same way down the row-head column. For example, skyrow=4 and
+            ' End landing on row 13 give erow=10.
+            erow = xlWs1.Cells(skyrow, bluecol).End(Excel.XlDirection.xlDown).row - skyrow + 1
+            objRange = xlWs1.Range(xlWs1.Cells(skyrow, skycol), xlWs1.Cells(skyrow + erow - 1, skycol + ncol - 1))
+            ' Range.Value returns 1-based arrays, hence the i-1 offsets below.
+            objData11 = objRange.Value
+            objRange = xlWs1.Range(xlWs1.Cells(bluerow, skycol), xlWs1.Cells(bluerow, ecol))
+            objColhead = objRange.Value
+            objRange = xlWs1.Range(xlWs1.Cells(skyrow, bluecol), xlWs1.Cells(skyrow + erow - 1, bluecol))
+            objRowhead = objRange.Value
+        Finally
+            ' Changes are discarded. Everything needed is already copied into arrays, so Excel can
+            ' quit before the grid is filled, and it quits also when the workbook fails to open or to
+            ' be read.
+            If xlWb IsNot Nothing Then xlWb.Close(False)
+            xlApp.Quit()
+            If xlWb IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWb)
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlapp)
+            xlWb = Nothing : xlWs1 = Nothing : objRange = Nothing
+        End Try
         With ItemSelectionGridView
+            .ColumnCount = 2
             .RowCount = 0
             .RowCount = ncol
         End With
@@ -359,9 +370,11 @@ Public Class SelectionForm
         Me.Text = data11cmt(1)
         With CheckAllItemRadio
             .Enabled = True
-            ' If this radio is already checked, no event is raised and the unchecks above remain.
-            ' If it was unchecked, its handler runs and checks every item again.
+            ' Its handler would check every item again, so it is off while the radio is checked and
+            ' the unchecks above remain.
+            RemoveHandler CheckAllItemRadio.CheckedChanged, AddressOf CheckAllItemRadio_CheckedChanged
             .Checked = True
+            AddHandler CheckAllItemRadio.CheckedChanged, AddressOf CheckAllItemRadio_CheckedChanged
         End With
         UncheckAllItemRadio.Enabled = True
         ItemSelectSetButton.Enabled = True
@@ -440,11 +453,11 @@ Public Class SelectionForm
                 If .Item(0, j - 1).Value = True Then
                     nitem = nitem + 1
                     s1 = 0
-                    ' This counts the blue cells in the item's matrix column over all items,
-                    ' checked or not, including the diagonal.
+                    ' This counts the blue cells in the item's matrix column over the other
+                    ' checked items, the cells that the analysis reads.
                     For i As Integer = 1 To ncol
                         With .Item(j + 1, i - 1)
-                            If .Style.ForeColor = Color.Blue Then
+                            If i <> j AndAlso ItemSelectionGridView.Item(0, i - 1).Value = True AndAlso .Style.ForeColor = Color.Blue Then
                                 s1 = s1 + 1
                                 If .Value < 0 Then
                                     ' The message gives the (row label, column label) of the
@@ -464,7 +477,7 @@ Public Class SelectionForm
                     End If
                     s1 = 0
                     For i As Integer = 1 To ncol
-                        If .Item(i + 1, j - 1).Style.ForeColor = Color.Blue Then s1 = s1 + 1
+                        If i <> j AndAlso .Item(0, i - 1).Value = True AndAlso .Item(i + 1, j - 1).Style.ForeColor = Color.Blue Then s1 = s1 + 1
                     Next i
                     If s1 < 2 Then
                         MsgBox(itemselectcmt2(0) & j & itemselectcmt2(1) & _

@@ -170,7 +170,7 @@ Partial Public Class TopForm
         Dim fext As String = Path.GetExtension(currentfile)
 
         'ドロップされたファイルの拡張子をチェック
-        Select Case fext
+        Select Case fext.ToLower()
 
             'Excelファイル
             Case ".xlsx"
@@ -189,54 +189,59 @@ Partial Public Class TopForm
 
         'Excel起動
         Dim xlApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
-        'Excelファイルオープン
-        Dim wb As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(currentfile)
-        'Excelファイルを不可視　
-        xlApp.Visible = False
+        Dim wb As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Try
+            'Excelファイルオープン
+            wb = xlApp.Workbooks.Open(currentfile)
+            'Excelファイルを不可視　
+            xlApp.Visible = False
 
-        'データシート名コンボボックスクリア
-        With DataSheetNameCombo
-            With .Items
-                .Clear()
+            'データシート名コンボボックスクリア
+            With DataSheetNameCombo
+                With .Items
+                    .Clear()
 
-                'データシート名コンボボックスにデータシート名追加
-                .Add(DataWSComboTop)
+                    'データシート名コンボボックスにデータシート名追加
+                    .Add(DataWSComboTop)
 
-                ' Sheets is 1-based and the placeholder sits at combo index 0, so combo index i
-                ' matches sheet i.
-                For i As Integer = 1 To wb.Sheets.Count Step 1
-                    .Add(wb.Sheets(i).name)
-                Next
+                    ' Sheets is 1-based and the placeholder sits at combo index 0, so combo index i
+                    ' matches sheet i.
+                    For i As Integer = 1 To wb.Sheets.Count Step 1
+                        .Add(wb.Sheets(i).name)
+                    Next
+                End With
+
+                'データシート選択コンボボックスのインデックスを設定
+                .SelectedIndex = 0
+                .Enabled = True
             End With
 
-            'データシート選択コンボボックスのインデックスを設定
-            .SelectedIndex = 0
-            .Enabled = True
-        End With
+            'フィックスコンボボックスクリア
+            With FixCombo_AMS
+                With .Items
+                    .Clear()
 
-        'フィックスコンボボックスクリア
-        With FixCombo_AMS
-            With .Items
-                .Clear()
+                    .Add(FixComboTop)
+                    ' The fix combo gets the same placeholder and sheet list as the data sheet combo.
+                    For i As Integer = 1 To wb.Sheets.Count Step 1
+                        .Add(wb.Sheets(i).name)
+                    Next
+                End With
 
-                .Add(FixComboTop)
-                ' The fix combo gets the same placeholder and sheet list as the data sheet combo.
-                For i As Integer = 1 To wb.Sheets.Count Step 1
-                    .Add(wb.Sheets(i).name)
-                Next
+                .SelectedIndex = 0
+
             End With
+        Finally
+            ' Close(False) discards any changes without a prompt, and Quit ends the hidden Excel
+            ' instance, also when the workbook fails to open or to be read.
+            If wb IsNot Nothing Then wb.Close(False)
+            xlApp.Quit()
 
-            .SelectedIndex = 0
-
-        End With
-
-        ' Close(False) discards any changes without a prompt, and Quit ends the hidden Excel
-        ' instance.
-        wb.Close(False)
-        xlApp.Quit()
-
-        wb = Nothing
-        xlApp = Nothing
+            If wb IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(wb)
+            wb = Nothing
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            xlApp = Nothing
+        End Try
 
         'topform前面
         Call Activate()
@@ -274,49 +279,54 @@ Partial Public Class TopForm
 
         'Excel起動
         Dim xlApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
-        'Excelファイルオープン
-        Dim wb As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(fileBox.FileName)
-        'Excelファイルを不可視　
-        xlApp.Visible = False
+        Dim wb As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Try
+            'Excelファイルオープン
+            wb = xlApp.Workbooks.Open(fileBox.FileName)
+            'Excelファイルを不可視　
+            xlApp.Visible = False
 
-        'データシート名コンボボックスクリア
-        With DataSheetNameCombo
-            With .Items
-                .Clear()
+            'データシート名コンボボックスクリア
+            With DataSheetNameCombo
+                With .Items
+                    .Clear()
 
-                'データシート名コンボボックスにデータシート名追加
-                .Add(DataWSComboTop)
+                    'データシート名コンボボックスにデータシート名追加
+                    .Add(DataWSComboTop)
 
-                For i As Integer = 1 To wb.Sheets.Count Step 1
-                    .Add(wb.Sheets(i).name)
-                Next
+                    For i As Integer = 1 To wb.Sheets.Count Step 1
+                        .Add(wb.Sheets(i).name)
+                    Next
+                End With
+
+                'データシート選択コンボボックスのインデックスを設定
+                .SelectedIndex = 0
+                .Enabled = True
             End With
 
-            'データシート選択コンボボックスのインデックスを設定
-            .SelectedIndex = 0
-            .Enabled = True
-        End With
+            'フィックスコンボボックスクリア
+            With FixCombo_AMS
+                With .Items
+                    .Clear()
 
-        'フィックスコンボボックスクリア
-        With FixCombo_AMS
-            With .Items
-                .Clear()
+                    .Add(FixComboTop)
+                    For i As Integer = 1 To wb.Sheets.Count Step 1
+                        .Add(wb.Sheets(i).name)
+                    Next
+                End With
 
-                .Add(FixComboTop)
-                For i As Integer = 1 To wb.Sheets.Count Step 1
-                    .Add(wb.Sheets(i).name)
-                Next
+                .SelectedIndex = 0
+
             End With
+        Finally
+            If wb IsNot Nothing Then wb.Close(False)
+            xlApp.Quit()
 
-            .SelectedIndex = 0
-
-        End With
-
-        wb.Close(False)
-        xlApp.Quit()
-
-        wb = Nothing
-        xlApp = Nothing
+            If wb IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(wb)
+            wb = Nothing
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            xlApp = Nothing
+        End Try
 
         FilePathText.Text = fileBox.FileName
 
@@ -344,38 +354,44 @@ Partial Public Class TopForm
 
                 'Excel起動
                 Dim xlApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
-                'Excelファイルオープン
-                Dim wb As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(FilePathText.Text)
-
-                'Excelファイルを不可視　
-                xlApp.Visible = False
-
-                'Excel はsheets(i)で番号に置き換えているため、シート名変更の際に「ワークシートの見出し」で設定した順序と異なる
-                'ことに対する対策。
-                Dim ws As Microsoft.Office.Interop.Excel.Worksheet = wb.Worksheets(DataSheetNameCombo.Text)
+                Dim wb As Microsoft.Office.Interop.Excel.Workbook = Nothing
+                Dim ws As Microsoft.Office.Interop.Excel.Worksheet = Nothing
+                Dim wsrange As Microsoft.Office.Interop.Excel.Range = Nothing
                 ' The preview always reads the fixed block A1:J20 (10 columns, 20 rows), whatever
                 ' the sheet actually holds.
                 Dim iCol As Integer = 10
                 Dim iRow As Integer = 20
-                Dim wsrange As Microsoft.Office.Interop.Excel.Range = ws.Range(ws.Cells(1, 1), ws.Cells(iRow, iCol))
+                Dim data As Object(,) = Nothing
+                Try
+                    'Excelファイルオープン
+                    wb = xlApp.Workbooks.Open(FilePathText.Text)
 
-                ' Value() on a multi-cell range gives a 1-based two-dimensional array, so data(1,
-                ' 1) is cell A1 and data(20, 10) is J20.
-                Dim data As Object(,) = CType(wsrange.Value(), Object(,))
+                    'Excelファイルを不可視　
+                    xlApp.Visible = False
 
-                wb.Close(False)
-                xlApp.Quit()
+                    'Excel はsheets(i)で番号に置き換えているため、シート名変更の際に「ワークシートの見出し」で設定した順序と異なる
+                    'ことに対する対策。
+                    ws = wb.Worksheets(DataSheetNameCombo.Text)
+                    wsrange = ws.Range(ws.Cells(1, 1), ws.Cells(iRow, iCol))
 
-                ' The values are already in the managed array, so Excel is closed and the COM
-                ' objects are released before the grid is filled.
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(wb)
-                wb = Nothing
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(ws)
-                ws = Nothing
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(wsrange)
-                wsrange = Nothing
-                System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
-                xlApp = Nothing
+                    ' Value() on a multi-cell range gives a 1-based two-dimensional array, so data(1,
+                    ' 1) is cell A1 and data(20, 10) is J20.
+                    data = CType(wsrange.Value(), Object(,))
+                Finally
+                    If wb IsNot Nothing Then wb.Close(False)
+                    xlApp.Quit()
+
+                    ' The values are already in the managed array, so Excel is closed and the COM
+                    ' objects are released before the grid is filled, or when opening or reading fails.
+                    If wb IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(wb)
+                    wb = Nothing
+                    If ws IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(ws)
+                    ws = Nothing
+                    If wsrange IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(wsrange)
+                    wsrange = Nothing
+                    System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+                    xlApp = Nothing
+                End Try
 
                 'データ選択画面にデータを設定
                 With SelectionForm

@@ -171,100 +171,107 @@ Partial Public Class TopForm
 
         'Excelへの出力
         Dim xlApp As Microsoft.Office.Interop.Excel.Application = New Microsoft.Office.Interop.Excel.Application
-        Dim wb As Microsoft.Office.Interop.Excel.Workbook = xlApp.Workbooks.Open(FilePathText.Text)
-        xlApp.Visible = False
-        Dim ws(2) As Microsoft.Office.Interop.Excel.Worksheet
-        For k As Integer = 0 To 2
-            ' A name already taken gets " (2)", " (3)"...
-            Dim name As String = sheetnamelist(k)
-            Dim copy As Integer = 1
-            Dim taken As Boolean = True
-            While taken
-                taken = False
-                For s As Integer = 1 To wb.Sheets.Count
-                    If wb.Sheets(s).Name = name Then taken = True
-                Next s
-                If taken Then
-                    copy += 1
-                    name = sheetnamelist(k) & " (" & copy & ")"
-                End If
-            End While
-            ws(k) = wb.Worksheets.Add(After:=wb.Sheets(wb.Sheets.Count))
-            ws(k).Name = name
-        Next k
+        Dim wb As Microsoft.Office.Interop.Excel.Workbook = Nothing
+        Try
+            wb = xlApp.Workbooks.Open(FilePathText.Text)
+            xlApp.Visible = False
+            Dim ws(2) As Microsoft.Office.Interop.Excel.Worksheet
+            For k As Integer = 0 To 2
+                ' A name already taken gets " (2)", " (3)"...
+                Dim name As String = sheetnamelist(k)
+                Dim copy As Integer = 1
+                Dim taken As Boolean = True
+                While taken
+                    taken = False
+                    For s As Integer = 1 To wb.Sheets.Count
+                        If wb.Sheets(s).Name = name Then taken = True
+                    Next s
+                    If taken Then
+                        copy += 1
+                        name = sheetnamelist(k) & " (" & copy & ")"
+                    End If
+                End While
+                ws(k) = wb.Worksheets.Add(After:=wb.Sheets(wb.Sheets.Count))
+                ws(k).Name = name
+            Next k
 
-        'Matrixシート：データ、入力、モデル、残差の各行列
-        Dim blocks() As String = {strdtmat, strinmat, strmomat, strremat}
-        For b As Integer = 0 To 3
-            Dim top As Integer = 1 + b * (n + 3)
-            With ws(0)
-                .Cells(top, 1).Value = blocks(b)
+            'Matrixシート：データ、入力、モデル、残差の各行列
+            Dim blocks() As String = {strdtmat, strinmat, strmomat, strremat}
+            For b As Integer = 0 To 3
+                Dim top As Integer = 1 + b * (n + 3)
+                With ws(0)
+                    .Cells(top, 1).Value = blocks(b)
+                    For i As Integer = 0 To n - 1
+                        .Cells(top + 1, i + 2).Value = label(i)
+                        .Cells(top + 2 + i, 1).Value = label(i)
+                        For j As Integer = 0 To n - 1
+                            Select Case b
+                                Case 0
+                                    .Cells(top + 2 + i, j + 2).Value = dt(i, j)
+                                Case 1
+                                    If use(i, j) Then .Cells(top + 2 + i, j + 2).Value = obs(i, j)
+                                Case 2
+                                    If i <> j Then .Cells(top + 2 + i, j + 2).Value = model(i, j)
+                                Case 3
+                                    If use(i, j) Then .Cells(top + 2 + i, j + 2).Value = obs(i, j) - model(i, j)
+                            End Select
+                        Next j
+                    Next i
+                End With
+            Next b
+
+            'Itemシート
+            With ws(1)
+                .Cells(1, 1).Value = stritem
+                .Cells(1, 2).Value = strcoord
+                .Cells(1, 4).Value = strcencoord
+                .Cells(1, 6).Value = strparam
+                For k As Integer = 0 To 1
+                    .Cells(2, 2 + k).Value = Icoordlabel(k)
+                    .Cells(2, 4 + k).Value = Icoordlabel(k)
+                Next k
+                For k As Integer = 0 To 3
+                    .Cells(2, 6 + k).Value = Iparamlabel(k)
+                Next k
                 For i As Integer = 0 To n - 1
-                    .Cells(top + 1, i + 2).Value = label(i)
-                    .Cells(top + 2 + i, 1).Value = label(i)
-                    For j As Integer = 0 To n - 1
-                        Select Case b
-                            Case 0
-                                .Cells(top + 2 + i, j + 2).Value = dt(i, j)
-                            Case 1
-                                If use(i, j) Then .Cells(top + 2 + i, j + 2).Value = obs(i, j)
-                            Case 2
-                                If i <> j Then .Cells(top + 2 + i, j + 2).Value = model(i, j)
-                            Case 3
-                                If use(i, j) Then .Cells(top + 2 + i, j + 2).Value = obs(i, j) - model(i, j)
-                        End Select
-                    Next j
+                    .Cells(3 + i, 1).Value = label(i)
+                    For k As Integer = 0 To 7
+                        .Cells(3 + i, 2 + k).Value = res(i, k)
+                    Next k
                 Next i
             End With
-        Next b
 
-        'Itemシート
-        With ws(1)
-            .Cells(1, 1).Value = stritem
-            .Cells(1, 2).Value = strcoord
-            .Cells(1, 4).Value = strcencoord
-            .Cells(1, 6).Value = strparam
-            For k As Integer = 0 To 1
-                .Cells(2, 2 + k).Value = Icoordlabel(k)
-                .Cells(2, 4 + k).Value = Icoordlabel(k)
-            Next k
-            For k As Integer = 0 To 3
-                .Cells(2, 6 + k).Value = Iparamlabel(k)
-            Next k
-            For i As Integer = 0 To n - 1
-                .Cells(3 + i, 1).Value = label(i)
-                For k As Integer = 0 To 7
-                    .Cells(3 + i, 2 + k).Value = res(i, k)
+            'Summaryシート
+            Slabel1(2, 1) = Format(Now, "yyyy/MM/dd")
+            Slabel1(3, 1) = Format(Now, "HH:mm:ss")
+            Dim fitlabel() As String = Ifitlabel.Concat(Mfitlabel).ToArray()
+            Dim fitvalue() As Double = fit.Concat(mfit).ToArray()
+            With ws(2)
+                For k As Integer = 0 To 3
+                    .Cells(1 + k, 1).Value = Slabel1(k, 0)
+                    .Cells(1 + k, 2).Value = Slabel1(k, 1)
                 Next k
-            Next i
-        End With
+                .Cells(6, 1).Value = stranalysismodel
+                .Cells(6, 2).Value = ModelCombo_AMS.Text
+                .Cells(6, 3).Value = NDimCombo_AMS.Text
+                .Cells(8, 1).Value = strfit
+                For k As Integer = 0 To fitlabel.Length - 1
+                    .Cells(9 + k, 1).Value = fitlabel(k)
+                    ' An index whose formula divides by zero, and the P-value when EDF <= 0, stay empty.
+                    If Not (Double.IsNaN(fitvalue(k)) OrElse Double.IsInfinity(fitvalue(k))) Then .Cells(9 + k, 2).Value = fitvalue(k)
+                Next k
+            End With
 
-        'Summaryシート
-        Slabel1(2, 1) = Format(Now, "yyyy/MM/dd")
-        Slabel1(3, 1) = Format(Now, "HH:mm:ss")
-        Dim fitlabel() As String = Ifitlabel.Concat(Mfitlabel).ToArray()
-        Dim fitvalue() As Double = fit.Concat(mfit).ToArray()
-        With ws(2)
-            For k As Integer = 0 To 3
-                .Cells(1 + k, 1).Value = Slabel1(k, 0)
-                .Cells(1 + k, 2).Value = Slabel1(k, 1)
-            Next k
-            .Cells(6, 1).Value = stranalysismodel
-            .Cells(6, 2).Value = ModelCombo_AMS.Text
-            .Cells(6, 3).Value = NDimCombo_AMS.Text
-            .Cells(8, 1).Value = strfit
-            For k As Integer = 0 To fitlabel.Length - 1
-                .Cells(9 + k, 1).Value = fitlabel(k)
-                ' An index whose formula divides by zero, and the P-value when EDF <= 0, stay empty.
-                If Not (Double.IsNaN(fitvalue(k)) OrElse Double.IsInfinity(fitvalue(k))) Then .Cells(9 + k, 2).Value = fitvalue(k)
-            Next k
-        End With
-
-        wb.Save()
-        wb.Close(False)
-        xlApp.Quit()
-        wb = Nothing
-        xlApp = Nothing
+            wb.Save()
+        Finally
+            ' Excel quits also when the workbook fails to open, to be written or to be saved.
+            If wb IsNot Nothing Then wb.Close(False)
+            xlApp.Quit()
+            If wb IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(wb)
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
+            wb = Nothing
+            xlApp = Nothing
+        End Try
 
         MsgBox(endcmt)
 

@@ -150,24 +150,46 @@ Public Class LoadingTests
     <Theory>
     <InlineData("negative", "The data element of (row, col)=(C, B) is negative. All the elements to be analized must be nonnegative.")>
     <InlineData("sparse", "The number of analyzable elements in the 2-th itemcolumn ( B ) in the data matrix must be larger than or equal to two.")>
-    <InlineData("two items", "Select three or more items.")>
+    <InlineData("sparse but for the diagonal", "The number of analyzable elements in the 2-th itemcolumn ( B ) in the data matrix must be larger than or equal to two.")>
+    <InlineData("no items", "Select three or more items.")>
     Sub SetItemsRefusesBadSelections(ByVal fault As String, ByVal message As String)
         Dim data = Books.Plain(4)
         If fault = "negative" Then data(2, 1) = -1
-        If fault = "sparse" Then
+        If fault.StartsWith("sparse") Then
             data(0, 1) = Double.NaN : data(2, 1) = Double.NaN
         End If
         Dim path As String = Books.Write(Books.Labels(4), data)
+        If fault = "sparse but for the diagonal" Then
+            ' B's own cell (row 5, column C) holds a number, which the analysis does not read.
+            Using book As New XLWorkbook(path)
+                book.Worksheet("Flows").Cell(5, 3).Value = 1
+                book.Save()
+            End Using
+        End If
         Ui.Run(Sub()
                    Dim top = Ui.ShowTopForm()
                    Dim sel = Books.Load(top, path)
                    Dim grid = sel.ItemSelectionGridView
-                   If fault = "two items" Then Books.ClickCell(grid, 1, 0)
-                   ' Set leaves the sparse item unchecked; the user checks it (or, with two items, B off).
-                   If fault <> "negative" Then Books.ClickCell(grid, 1, 1)
+                   If fault = "no items" Then sel.UncheckAllItemRadio.Checked = True
+                   ' Set leaves the sparse item unchecked; the user checks it.
+                   If fault.StartsWith("sparse") Then Books.ClickCell(grid, 1, 1)
                    Assert.Equal({message}, Ui.Messages(Sub() sel.ItemSelectSetButton.PerformClick()))
                    Assert.True(sel.Visible)
                    Assert.False(top.AnalysisTabControl.Enabled)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub SetItemsPassesOverANegativeValueOfAnUncheckedItem()
+        Dim data = Books.Plain(4)
+        data(2, 1) = -1
+        Dim path As String = Books.Write(Books.Labels(4), data)
+        Ui.Run(Sub()
+                   Dim top = Ui.ShowTopForm()
+                   Dim sel = Books.Load(top, path)
+                   Books.ClickCell(sel.ItemSelectionGridView, 1, 2)
+                   Assert.Empty(Ui.Messages(Sub() sel.ItemSelectSetButton.PerformClick()))
+                   Assert.True(top.AnalysisTabControl.Enabled)
                End Sub)
     End Sub
 
