@@ -164,9 +164,8 @@ Partial Public Class TopForm
         Dim filenames As String() = CType(e.Data.GetData(DataFormats.FileDrop), String())
 
         'ドロップされたデータの内容と拡張子を取得
-        Dim tempdroppbj As Object = e.Data.GetData(DataFormats.FileDrop)
         ' Only the first dropped file is used; any others are ignored.
-        Dim currentfile As String = tempdroppbj(0)
+        Dim currentfile As String = filenames(0)
         Dim fext As String = Path.GetExtension(currentfile)
 
         'ドロップされたファイルの拡張子をチェック

@@ -9,7 +9,7 @@ Public Class monitorform
         dt2 = DateTime.Now
         ' Measured from load, since dt1 is set only there, so repeated Stop presses report growing
         ' totals.
-        Dim ts As New TimeSpan(dt2.Subtract(dt1).Ticks)
+        Dim ts As TimeSpan = dt2.Subtract(dt1)
         MsgBox(ts.ToString)
     End Sub
 End Class
