@@ -45,7 +45,7 @@ Public Class SelectionForm
 
     '----------------------------
     ' Form Load
-    Private Sub ItemSelectionForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub SelectionForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ItemSelectReturnButton.Text = frmrtn
         Data11Button.Text = frmset
         CheckAllItemRadio.Text = frmcheck
@@ -231,7 +231,7 @@ Public Class SelectionForm
 
     '----------------------------
     'Data11 Button
-    Private Sub data11Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Data11Button.Click
+    Private Sub Data11Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Data11Button.Click
         With Data11GridView
             orarow = -1
             For i As Integer = 1 To vrow
@@ -253,14 +253,14 @@ Public Class SelectionForm
             Next i
         End With
 
-        Dim xlapp As New Excel.Application
+        Dim xlApp As New Excel.Application
         Dim xlWb As Excel.Workbook = Nothing
         Dim xlWs1 As Excel.Worksheet = Nothing
         Dim erow As Integer
         Dim objRange As Excel.Range = Nothing
         Dim objData11, objColhead, objRowhead As Object(,)
         Try
-            xlWb = xlapp.Workbooks.Open(TopForm.FilePathText.Text)
+            xlWb = xlApp.Workbooks.Open(TopForm.FilePathText.Text)
             xlApp.Visible = False
             xlWs1 = xlWb.Worksheets(TopForm.DataSheetNameCombo.Text)
             ' The data width ends at the last contiguous non-empty header cell. For example, skycol=3
@@ -284,7 +284,7 @@ Public Class SelectionForm
             If xlWb IsNot Nothing Then xlWb.Close(False)
             xlApp.Quit()
             If xlWb IsNot Nothing Then System.Runtime.InteropServices.Marshal.ReleaseComObject(xlWb)
-            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlapp)
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(xlApp)
             xlWb = Nothing : xlWs1 = Nothing : objRange = Nothing
         End Try
         With ItemSelectionGridView
@@ -443,7 +443,7 @@ Public Class SelectionForm
     End Sub
 
     '----------------------------
-    Private Sub ItemSelectsetButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemSelectSetButton.Click
+    Private Sub ItemSelectSetButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ItemSelectSetButton.Click
         With ItemSelectionGridView
             nitem = 0
             ' Item labels by row, used in the messages.

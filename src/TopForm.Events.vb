@@ -490,7 +490,7 @@ Partial Public Class TopForm
 
     '分析モデル設定ＮDimコンボボックス選択変更
     '先頭の項目が選択された時は２番目の項目に戻し、フィックスコンボの表示を初期化する。
-    Private Sub NDimCombo_AMS_DropDownClosed(sender As Object, e As EventArgs) Handles NDimCombo_AMS.SelectedIndexChanged
+    Private Sub NDimCombo_AMS_SelectedIndexChanged(sender As Object, e As EventArgs) Handles NDimCombo_AMS.SelectedIndexChanged
 
         With NDimCombo_AMS
 
